@@ -18,7 +18,7 @@ Public Class MainForm
     ''' <summary>
     ''' Each byte becomes two uppercase hex digits with no separator, e.g. {10, 255} gives "0AFF".
     ''' </summary>
-    Public Function HexToString(ByVal arr() As Byte) As String
+    Public Shared Function HexToString(ByVal arr() As Byte) As String
         Dim nTmpstr As String = ""
         For i As Integer = 0 To arr.Length - 1
             nTmpstr &= Microsoft.VisualBasic.Right("0" & Hex(arr(i)), 2)
