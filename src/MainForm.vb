@@ -56,7 +56,7 @@ Public Class MainForm
 
         Dim nLocalEndPoint As New System.Net.IPEndPoint(System.Net.IPAddress.Parse(TbScrIp.Text), 0)
         ' Every card command, broadcast or direct, goes to port 10086.
-        nBroadcastPoint = New System.Net.IPEndPoint(System.Net.IPAddress.Broadcast, Int32.Parse(CStr(10086)))
+        nBroadcastPoint = New System.Net.IPEndPoint(System.Net.IPAddress.Parse(Configuration.ConfigurationManager.AppSettings("CardAddress")), Int32.Parse(CStr(10086)))
 
         Try
             nUdpClient = New Net.Sockets.UdpClient(nLocalEndPoint)
