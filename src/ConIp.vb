@@ -4,7 +4,7 @@
 Public Class ConIp
     Inherits UserControl
 
-    Private WithEvents TbIp As New TextBox With {.Dock = DockStyle.Fill}
+    Private TbIp As New TextBox With {.Dock = DockStyle.Fill}
     ''' <summary>
     ''' The four numbers read by the last GetIp.
     ''' </summary>
