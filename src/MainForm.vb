@@ -61,8 +61,11 @@ Public Class MainForm
         Try
             nUdpClient = New Net.Sockets.UdpClient(nLocalEndPoint)
         Catch ex As Exception
-            ' On bind failure no receive thread is started and nUdpClient stays unset.
+            ' On bind failure no receive thread is started and nUdpClient stays unset, so the scan
+            ' buttons, which every other command depends on, are disabled.
             TbMsg.Text = ex.Message + vbCrLf + "错误：此端点已经被使用"
+            BtScan.Enabled = False
+            BtScanIp.Enabled = False
             Exit Sub
         End Try
 
@@ -74,7 +77,7 @@ Public Class MainForm
 
     Private Sub TbPort_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TbPort1.TextChanged, TbPort2.TextChanged, TbPort3.TextChanged
         Dim tb As TextBox = sender
-        Dim nvalue As Integer
+        Dim nvalue As Double
 
         nvalue = Val(tb.Text)
 
