@@ -56,7 +56,7 @@ Public Class MainForm
 
         Dim nLocalEndPoint As New System.Net.IPEndPoint(System.Net.IPAddress.Parse(TbScrIp.Text), 0)
         ' Every card command, broadcast or direct, goes to port 10086.
-        nBroadcastPoint = New System.Net.IPEndPoint(System.Net.IPAddress.Parse(Configuration.ConfigurationManager.AppSettings("CardAddress")), Int32.Parse(CStr(10086)))
+        nBroadcastPoint = New System.Net.IPEndPoint(System.Net.IPAddress.Parse(Configuration.ConfigurationManager.AppSettings("CardAddress")), 10086)
 
         Try
             nUdpClient = New Net.Sockets.UdpClient(nLocalEndPoint)
@@ -185,7 +185,7 @@ Public Class MainForm
             Dim strtmp As String = LBip.Text
             Dim nIpEndIndex As Short = strtmp.IndexOf("}")
             strtmp = strtmp.Substring(1, nIpEndIndex - 1)
-            nRemoteEndPoint = New System.Net.IPEndPoint(System.Net.IPAddress.Parse(strtmp), Int32.Parse(CStr(10086)))
+            nRemoteEndPoint = New System.Net.IPEndPoint(System.Net.IPAddress.Parse(strtmp), 10086)
             Dim sendCmd As New ConfigWin.EIoCardExCommandClass
             sendCmd.Command_SetNetParm(sarray, sarray.Length)
             nUdpClient.Send(sendCmd.SendByte, sendCmd.SendByte(0), nRemoteEndPoint)
@@ -198,7 +198,7 @@ Public Class MainForm
             Dim strtmp As String = LBip.Text
             Dim nIpEndIndex As Short = strtmp.IndexOf("}")
             strtmp = strtmp.Substring(1, nIpEndIndex - 1)
-            nRemoteEndPoint = New System.Net.IPEndPoint(System.Net.IPAddress.Parse(strtmp), Int32.Parse(CStr(10086)))
+            nRemoteEndPoint = New System.Net.IPEndPoint(System.Net.IPAddress.Parse(strtmp), 10086)
             Dim sendCmd As New ConfigWin.EIoCardExCommandClass
             sendCmd.Command_ResetSystem()
             nUdpClient.Send(sendCmd.SendByte, sendCmd.SendByte(0), nRemoteEndPoint)
@@ -250,7 +250,7 @@ Public Class MainForm
             Dim strtmp As String = LBip.Text
             Dim nIpEndIndex As Short = strtmp.IndexOf("}")
             strtmp = strtmp.Substring(1, nIpEndIndex - 1)
-            nRemoteEndPoint = New System.Net.IPEndPoint(System.Net.IPAddress.Parse(strtmp), Int32.Parse(CStr(10086)))
+            nRemoteEndPoint = New System.Net.IPEndPoint(System.Net.IPAddress.Parse(strtmp), 10086)
             Dim sendCmd As New ConfigWin.EIoCardExCommandClass
             sendCmd.Command_WriteConfigInput(sarray, sarray.Length)
             nUdpClient.Send(sendCmd.SendByte, sendCmd.SendByte(0), nRemoteEndPoint)
@@ -263,7 +263,7 @@ Public Class MainForm
             Dim strtmp As String = LBip.Text
             Dim nIpEndIndex As Short = strtmp.IndexOf("}")
             strtmp = strtmp.Substring(1, nIpEndIndex - 1)
-            nRemoteEndPoint = New System.Net.IPEndPoint(System.Net.IPAddress.Parse(strtmp), Int32.Parse(CStr(10086)))
+            nRemoteEndPoint = New System.Net.IPEndPoint(System.Net.IPAddress.Parse(strtmp), 10086)
             Dim sendCmd As New ConfigWin.EIoCardExCommandClass
             sendCmd.Command_ReadConfigInput()
 
